@@ -1,0 +1,59 @@
+' Stand-in for Outlook's interop (Office and COM can't be had here). A profile's store is
+' the file named after it plus ".txt" in the working directory: one contact a line, full
+' name and e-mail address separated by a tab.
+Namespace Microsoft.Office.Interop.Outlook
+
+	Public Enum OlDefaultFolders
+		olFolderContacts = 10
+	End Enum
+
+	Public Class Application
+		Public Function GetNamespace(type As String) As [NameSpace]
+			Return New [NameSpace]
+		End Function
+	End Class
+
+	Public Class [NameSpace]
+		Private store As String()
+
+		' A profile with no store can't log on: reading it throws.
+		Public Sub Logon(profile As String, password As String, showDialog As Boolean, newSession As Boolean)
+			store = IO.File.ReadAllLines(profile & ".txt")
+		End Sub
+
+		Public Function GetDefaultFolder(folder As OlDefaultFolders) As MAPIFolder
+			Dim contacts As New Items
+			For Each line In store
+				Dim fields = line.Split(ControlChars.Tab)
+				contacts.Add(New ContactItem With {.FullName = fields(0), .Email1Address = fields(1)})
+			Next
+			Return New MAPIFolder With {.Items = contacts}
+		End Function
+	End Class
+
+	Public Class MAPIFolder
+		Public Property Items As Items
+	End Class
+
+	Public Class Items
+		Inherits ObjectModel.Collection(Of ContactItem)
+		Private position As Integer
+
+		Public Function GetFirst() As ContactItem
+			position = -1
+			Return GetNext()
+		End Function
+
+		' Nothing past the last item.
+		Public Function GetNext() As ContactItem
+			position += 1
+			Return If(position < Count, Me(position), Nothing)
+		End Function
+	End Class
+
+	Public Class ContactItem
+		Public Property FullName As String
+		Public Property Email1Address As String
+	End Class
+
+End Namespace
