@@ -14,7 +14,7 @@ Module ContactWizard
 			'Outlook objects.
 			Dim ol As New Microsoft.Office.Interop.Outlook.Application
 			Dim omobj As Microsoft.Office.Interop.Outlook.MAPIFolder
-			Dim cont As ContactItem
+			Dim cont As Object
 			Dim contacts As Items
 			Dim myNamespace As [NameSpace]
 			Dim obj As Object
@@ -43,6 +43,7 @@ Module ContactWizard
 			' Contact Items in Folder
 			cont = contacts.GetFirst
 			For Each cont In contacts
+				If Not TypeOf cont Is ContactItem Then Continue For
 				worksheet.Cells(1, 1) = "NAME"
 				worksheet.Cells(1, 2) = "EMAIL ADDRESS"
 				worksheet.Cells(r, 1) = cont.FullName

@@ -1,6 +1,6 @@
 ' Stand-in for Outlook's interop (Office and COM can't be had here). A profile's store is
-' the file named after it plus ".txt" in the working directory: one contact a line, full
-' name and e-mail address separated by a tab.
+' the file named after it plus ".txt" in the working directory: one item a line, a contact's
+' full name and e-mail address separated by a tab, or a distribution list's name alone.
 Namespace Microsoft.Office.Interop.Outlook
 
 	Public Enum OlDefaultFolders
@@ -25,7 +25,11 @@ Namespace Microsoft.Office.Interop.Outlook
 			Dim contacts As New Items
 			For Each line In store
 				Dim fields = line.Split(ControlChars.Tab)
-				contacts.Add(New ContactItem With {.FullName = fields(0), .Email1Address = fields(1)})
+				If fields.Length = 1 Then
+					contacts.Add(New DistListItem)
+				Else
+					contacts.Add(New ContactItem With {.FullName = fields(0), .Email1Address = fields(1)})
+				End If
 			Next
 			Return New MAPIFolder With {.Items = contacts}
 		End Function
@@ -36,16 +40,16 @@ Namespace Microsoft.Office.Interop.Outlook
 	End Class
 
 	Public Class Items
-		Inherits ObjectModel.Collection(Of ContactItem)
+		Inherits ObjectModel.Collection(Of Object)
 		Private position As Integer
 
-		Public Function GetFirst() As ContactItem
+		Public Function GetFirst() As Object
 			position = -1
 			Return GetNext()
 		End Function
 
 		' Nothing past the last item.
-		Public Function GetNext() As ContactItem
+		Public Function GetNext() As Object
 			position += 1
 			Return If(position < Count, Me(position), Nothing)
 		End Function
@@ -54,6 +58,9 @@ Namespace Microsoft.Office.Interop.Outlook
 	Public Class ContactItem
 		Public Property FullName As String
 		Public Property Email1Address As String
+	End Class
+
+	Public Class DistListItem
 	End Class
 
 End Namespace

@@ -8,7 +8,7 @@ Public Class ContactWizardTests
 	Public Sub ExportsEveryContactUnderTheHeader()
 		Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 		Directory.CreateDirectory(folder)
-		File.WriteAllText(Path.Combine(folder, "YourValidProfile.txt"), "Ada Lovelace" & vbTab & "ada@example.com" & vbLf & "Alan Turing" & vbTab & "alan@example.com" & vbLf)
+		File.WriteAllText(Path.Combine(folder, "YourValidProfile.txt"), "Ada Lovelace" & vbTab & "ada@example.com" & vbLf & "Friends" & vbLf & "Alan Turing" & vbTab & "alan@example.com" & vbLf)
 		Environment.CurrentDirectory = folder
 
 		AppDomain.CurrentDomain.ExecuteAssembly(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ContactWizard.exe"))
