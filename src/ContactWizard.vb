@@ -13,7 +13,7 @@ Module ContactWizard
 		Try
 			'Outlook objects.
 			Dim ol As New Microsoft.Office.Interop.Outlook.Application
-			Dim omobj As Microsoft.Office.Interop.Outlook.MAPIFolder
+			Dim contactsFolder As Microsoft.Office.Interop.Outlook.MAPIFolder
 			Dim cont As Object
 			Dim contacts As Items
 			Dim myNamespace As [NameSpace]
@@ -32,8 +32,8 @@ Module ContactWizard
 			myNamespace = ol.GetNamespace("MAPI")
 			myNamespace.Logon("YourValidProfile", "myPassword", True, True)
 			' Reads the default contacts folder of the profile logged on above.
-			omobj = myNamespace.GetDefaultFolder(OlDefaultFolders.olFolderContacts)
-			contacts = omobj.Items
+			contactsFolder = myNamespace.GetDefaultFolder(OlDefaultFolders.olFolderContacts)
+			contacts = contactsFolder.Items
 			Debug.Print(CStr(contacts.Count))
 
 			Dim ctr As Integer
