@@ -36,8 +36,6 @@ Module ContactWizard
 			contacts = contactsFolder.Items
 			Debug.Print(CStr(contacts.Count))
 
-			Dim ctr As Integer
-			ctr = contacts.Count
 			' Row 1 holds the header, so the first contact goes to row 2, the second to row 3.
 			Dim r As Integer = 2
 			' Contact Items in Folder
