@@ -17,14 +17,12 @@ Module ContactWizard
 			Dim cont As Object
 			Dim contacts As Items
 			Dim myNamespace As [NameSpace]
-			Dim obj As Object
-			' Missing.Value marks an omitted optional COM argument, so Workbooks.Add uses its
-			' default.
-			obj = Missing.Value
 
 			'excel object
 			Dim xla As New Microsoft.Office.Interop.Excel.Application
-			Dim workbook As Microsoft.Office.Interop.Excel.Workbook = xla.Workbooks.Add(obj)
+			' Missing.Value marks an omitted optional COM argument, so Workbooks.Add uses its
+			' default.
+			Dim workbook As Microsoft.Office.Interop.Excel.Workbook = xla.Workbooks.Add(Missing.Value)
 			Dim worksheet As Microsoft.Office.Interop.Excel.Worksheet = workbook.Sheets("sheet1")
 
 			Console.WriteLine("test1")
