@@ -36,10 +36,7 @@ Namespace Microsoft.Office.Interop.Excel
 	Public Class Worksheet
 		Friend sheet As ClosedXML.Excel.IXLWorksheet
 
-		Public Property Cells(row As Integer, column As Integer) As Object
-			Get
-				Return sheet.Cell(row, column).Value
-			End Get
+		Public WriteOnly Property Cells(row As Integer, column As Integer) As Object
 			Set(value As Object)
 				sheet.Cell(row, column).Value = value
 			End Set
